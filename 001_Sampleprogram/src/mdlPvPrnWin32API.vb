@@ -107,7 +107,7 @@ Module mdlPvPrnWin32API
                 ' The caret position against the point decides which part grows. Before the point
                 ' the integer part is capped at beforeLen, and after it the fraction is capped at
                 ' afterLen.
-                If index > insertPos AndAlso beforeAfterArr(0).Length >= beforeLen Then
+                If index >= insertPos AndAlso beforeAfterArr(0).Length >= beforeLen Then
                     e.Handled = True
                 ElseIf index < insertPos AndAlso beforeAfterArr(1).Length >= afterLen Then
                     e.Handled = True
