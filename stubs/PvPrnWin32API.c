@@ -145,7 +145,8 @@ static BOOL connect_tcp(const char *host, int port)
     return fd >= 0;
 }
 
-BOOL DisconnectPrinter(void)
+/* Static, so that the export calls below stay in this library when both copies are loaded. */
+static BOOL disconnect(void)
 {
     if (fd < 0)
         return 0;
@@ -155,25 +156,36 @@ BOOL DisconnectPrinter(void)
     return 1;
 }
 
-int ConnectPrinter(int nInterface, const char *szPortName, int nBaudRate, int nDataBits, int nParity,
-                   int nStopBits, int nFlowControl)
+static int connect_port(int nInterface, const char *szPortName, int nBaudRate, int nDataBits, int nParity,
+                        int nStopBits, int nFlowControl)
 {
-    DisconnectPrinter();
+    disconnect();
     if (nInterface == 4)
         return connect_tcp(szPortName, nBaudRate) ? 0 : -1;
     if (nInterface != 0 && nInterface != 1 && nInterface != 2 && nInterface != 5)
         return -1;
     fd = open(szPortName, O_WRONLY | O_CREAT | O_APPEND | O_NOCTTY, 0666);
     if (fd >= 0 && isatty(fd) && !set_line(nBaudRate, nDataBits, nParity, nStopBits, nFlowControl))
-        DisconnectPrinter();
+        disconnect();
     return fd >= 0 ? 0 : -1;
+}
+
+BOOL DisconnectPrinter(void)
+{
+    return disconnect();
+}
+
+int ConnectPrinter(int nInterface, const char *szPortName, int nBaudRate, int nDataBits, int nParity,
+                   int nStopBits, int nFlowControl)
+{
+    return connect_port(nInterface, szPortName, nBaudRate, nDataBits, nParity, nStopBits, nFlowControl);
 }
 
 int ConnectPrinterW(int nInterface, const WCHAR *szPortName, int nBaudRate, int nDataBits, int nParity,
                     int nStopBits, int nFlowControl)
 {
     char *port = utf8(szPortName);
-    int result = ConnectPrinter(nInterface, port, nBaudRate, nDataBits, nParity, nStopBits, nFlowControl);
+    int result = connect_port(nInterface, port, nBaudRate, nDataBits, nParity, nStopBits, nFlowControl);
     free(port);
     return result;
 }

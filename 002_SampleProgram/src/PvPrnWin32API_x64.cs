@@ -92,6 +92,7 @@ namespace SampleProgram
 
         [DllImport("PvPrnWin32API_x64.dll", CallingConvention = CallingConvention.StdCall)]
         public static extern bool PrintDeviceFontW(
+            [In] int nCodePage,
             [In] int nHorizontalPos, 
             [In] int nVerticalPos, 
             [In] int nFontName, 

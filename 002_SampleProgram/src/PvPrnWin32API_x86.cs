@@ -49,11 +49,11 @@ namespace SampleProgram
         [DllImport("PvPrnWin32API.dll")]
         public static extern Boolean PrintDeviceFont(Int32 nHorizontalPos, Int32 nVerticalPos, Int32 nFontName, Int32 nHorizontalMulti, Int32 nVerticalMulti, Int32 nRotation, Boolean bBold, [MarshalAs(UnmanagedType.LPStr)] String szText);
         /// <summary>
-        /// Wide variant: only the text parameter is sent as UTF-16. The font and position arguments
-        /// are the same as in PrintDeviceFont.
+        /// Wide variant: only the text parameter is sent as UTF-16. The code page comes first,
+        /// then the font and position arguments of PrintDeviceFont.
         /// </summary>
         [DllImport("PvPrnWin32API.dll")]
-        public static extern Boolean PrintDeviceFontW(Int32 nHorizontalPos, Int32 nVerticalPos, Int32 nFontName, Int32 nHorizontalMulti, Int32 nVerticalMulti, Int32 nRotation, Boolean bBold, [MarshalAs(UnmanagedType.LPWStr)] String szText);
+        public static extern Boolean PrintDeviceFontW(Int32 nCodePage, Int32 nHorizontalPos, Int32 nVerticalPos, Int32 nFontName, Int32 nHorizontalMulti, Int32 nVerticalMulti, Int32 nRotation, Boolean bBold, [MarshalAs(UnmanagedType.LPWStr)] String szText);
 
         // Setting configuration of the printer
         [DllImport("PvPrnWin32API.dll")]
