@@ -78,8 +78,10 @@ Public Class frmMain
                 ' The name of each ERR_CODE_* bit that is set.
                 Dim names As New List(Of String)
                 For Each field As Reflection.FieldInfo In GetType(mdlPvPrnWin32API).GetFields()
-                    If field.Name.StartsWith("ERR_CODE_") AndAlso CInt(field.GetValue(Nothing)) > 0 _
-                        AndAlso (nStatus And CInt(field.GetValue(Nothing))) <> 0 Then names.Add(field.Name)
+                    If field.Name.StartsWith("ERR_CODE_") Then
+                        Dim nBit As Integer = CInt(field.GetValue(Nothing))
+                        If nBit > 0 AndAlso (nStatus And nBit) <> 0 Then names.Add(field.Name)
+                    End If
                 Next
                 lblStatus.Text = String.Join(", ", names)
         End Select
