@@ -141,7 +141,7 @@ static BOOL connect_tcp(const char *host, int port)
         }
     }
     freeaddrinfo(found);
-    is_socket = 1;
+    is_socket = fd >= 0;
     return fd >= 0;
 }
 
