@@ -52,7 +52,7 @@ Module mdlPvPrnWin32API
         ' pass, and every other key, including signs and letters, is dropped.
         If e.KeyChar = "." Then
             e.Handled = True
-        ElseIf e.KeyChar = Convert.ToChar(8) OrElse e.KeyChar = Convert.ToChar(46) Then
+        ElseIf e.KeyChar = ControlChars.Back OrElse e.KeyChar = Convert.ToChar(46) Then
             e.Handled = False
         ElseIf Char.IsDigit(e.KeyChar) Then
             e.Handled = False
@@ -68,7 +68,7 @@ Module mdlPvPrnWin32API
 
         ' Backspace returns before the cast, so it is always accepted, even when sender is not a
         ' TextBox.
-        If e.KeyChar = Convert.ToChar(8) Then Exit Sub
+        If e.KeyChar = ControlChars.Back Then Exit Sub
 
         Dim tbPoint As System.Windows.Forms.TextBox
         ' Every other key needs a TextBox sender. Any other control type makes CType throw
