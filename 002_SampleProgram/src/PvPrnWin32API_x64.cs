@@ -73,7 +73,7 @@ namespace SampleProgram
             [In] int nBarcodeHeight,
             [In] int nRotation,
             [In] int nHRI, 
-            [Out] byte[] pData);
+            [In] byte[] pData);
 
         /// <summary>
         /// szText goes through the ANSI code page, so characters it lacks may be replaced.
