@@ -152,7 +152,7 @@ Public Class frmMainTests
     <Fact>
     Public Sub WholeNumberBoxesTakeDigitsAndBackspaceOnly()
         Assert.True(Typed("txtDensity", "1", 1, "5"c))
-        Assert.True(Typed("txtDensity", "15", 2, Convert.ToChar(8)))
+        Assert.True(Typed("txtDensity", "15", 2, ControlChars.Back))
         Assert.False(Typed("txtDensity", "1", 1, "."c))
         Assert.False(Typed("txtCopies", "1", 1, "-"c))
         Assert.False(Typed("txtBaudRate", "96", 2, "a"c))
@@ -170,7 +170,7 @@ Public Class frmMainTests
         Assert.False(Typed("txtGap", "1234.5", 4, "9"c))
         Assert.True(Typed("txtGap", "12.5", 2, "3"c, 1))
         Assert.False(Typed("txtGap", "12", 2, "+"c))
-        Assert.True(Typed("txtGap", "12", 2, Convert.ToChar(8)))
+        Assert.True(Typed("txtGap", "12", 2, ControlChars.Back))
     End Sub
 
 End Class
